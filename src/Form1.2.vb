@@ -1,0 +1,410 @@
+Imports System.IO
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Dim Cell(,) As Integer
+    Dim PuzzleNum As Integer
+    Dim NumberOfPuzzles As Integer
+    Dim PuzzleRow(,) As String
+    Dim PuzzleSelecedFromFile As Boolean
+    Dim ComputerPlacingDigit As Boolean
+    Dim SolveAllGames As Boolean
+    Dim TimeToSolvePuzzle() As String
+
+
+    ''' <summary>
+    ''' Row is the caller's parse state for the .txt format: -1 means the file header line, 0 means
+    ''' a puzzle title is expected, and 1 to 9 are grid rows. On a rejected puzzle PuzzleNum is
+    ''' stepped back and False is returned.
+    ''' </summary>
+    Private Function ProcessLineOfText(ByVal LineOfText As String, ByRef Row As Integer) As Boolean
+        'Process all the lines of the *.txt file that are passed in ---- Only store puzzles starting on line 1
+        If Row = -1 Then
+            PuzzleRow(0, 0) = LineOfText '&& process describver
+        ElseIf Row = 0 Then
+            If LineOfText.Length > 0 Then 'if line not blank
+                If LineOfText.Trim(" ") <> "" Then 'if line not blank
+                    PuzzleNum += 1
+                    Dim index2 As Integer = LineOfText.IndexOf("'--")
+                    If index2 > -1 Then
+                        ' Drops the "'--" note and the one character before it from the title,
+                        ' e.g. "Easy 1 '--hint" gives "Easy 1".
+                        LineOfText = RTrim(LineOfText.Substring(0, index2 - 1))
+                    End If
+                    PuzzleRow(PuzzleNum, 0) = LineOfText
+                Else
+                    ' Blank lines before a title are skipped and Row stays at 0.
+                    Return True
+                End If
+            Else
+                Return True
+            End If
+        ElseIf Row > 0 And Row <= 9 Then
+            If LineOfText.Length > 0 Then
+                If LineOfText.Length <> 9 Then
+                    MsgBox("Puzzle #" & PuzzleNum & " entitled " & PuzzleRow(PuzzleNum, 0) & "--has a row without exactly 9 characters", MsgBoxStyle.OkOnly, "Invalid Puzzle")
+                    PuzzleNum -= 1
+                    Return False
+                End If
+                'Make sure the nine row characters are numeric or a space
+                For i As Integer = 1 To LineOfText.Length
+                    Dim character As String
+                    character = LineOfText.Substring(i - 1, 1)
+                    ' Val of a space and of "0" are both 0, so only 1 to 9 or a space pass. A "0"
+                    ' in a .txt grid is rejected.
+                    If (Val(character) = 0) And (Not character = " ") Then
+                        MsgBox("Puzzle #" & PuzzleNum & " entitled " & PuzzleRow(PuzzleNum, 0) & "--has non-numeric character(s)", MsgBoxStyle.OkOnly, "Invalid Puzzle")
+                        PuzzleNum -= 1
+                        Return False
+                    End If
+                Next
+                PuzzleRow(PuzzleNum, Row) = LineOfText
+            Else
+                ' An empty line inside the nine grid rows means the puzzle ended early.
+                MsgBox("Puzzle #" & PuzzleNum & " entitled " & PuzzleRow(PuzzleNum, 0) & "--has less than 9 rows", MsgBoxStyle.OkOnly, "Invalid Puzzle")
+                PuzzleNum -= 1
+                Return False
+            End If
+        End If
+
+        'Once 9 rows stored for an individual puzzle, reset the row counter
+        If Row = 9 Or LineOfText.Length = 0 Then
+            'Begin next game
+            Row = 0
+        Else
+            ' After the header (-1) this moves to 0; after row 9 the reset above returns to 0, so
+            ' the next non-blank line is read as a title.
+            Row += 1
+        End If
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' One .sdo line holds 81 characters, read as nine rows of nine. A line shorter than 81 throws
+    ''' in Substring and is rejected by the Catch.
+    ''' </summary>
+    Private Function ProcessLineOfTextSDO(ByVal LineOfText As String) As Boolean
+        'Accepts string of 81 digits and populates the database --- an individual game is one line of text
+        'Reads *.sdo file
+        Try
+            ' PuzzleNum is raised before validation, so every failure path must lower it again.
+            PuzzleNum += 1
+            For i As Integer = 1 To 9
+                'Set up puzzles with title being row 0, so actually, only store rows 1 thru 9
+                PuzzleRow(PuzzleNum, i) = LineOfText.Substring((i - 1) * 9, 9)
+                'check for validity of values entered
+                For j As Integer = 1 To 9
+                    ' Unlike the .txt reader, "0" passes here, and it stands for an empty cell.
+                    If Not IsNumeric(PuzzleRow(PuzzleNum, i)(j - 1)) Then
+                        MsgBox("Puzzle #" & PuzzleNum & " has a non-numeric digit")
+                        PuzzleNum -= 1
+                        Return False
+                    End If
+                Next
+            Next
+
+            Dim I1 As Integer = OpenFileDialog1.FileName.LastIndexOf("\")
+            Dim I2 As Integer = OpenFileDialog1.FileName.Length
+            ' The title is the file name without its directory and its last four characters, e.g.
+            ' "C:\p\hard.sdo" gives I1=4, I2=13 and Substring(5, 4) = "hard".
+            Dim sTitle As String = OpenFileDialog1.FileName.Substring(I1 + 1, I2 - 5 - I1)
+            PuzzleRow(PuzzleNum, 0) = sTitle & " #" & PuzzleNum
+            PuzzleRow(0, 0) = sTitle
+        Catch ex As Exception
+            MsgBox("File does not contain a valid Sudoku puzzle")
+            PuzzleNum -= 1
+            Return False
+        End Try
+        Return True
+    End Function
+
+    Private Sub mnuCloseItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCloseItem.Click
+        ' Clearing OpenFileDialog1.FileName at the end makes later save dialogs fall back to the
+        ' "SamplePuzzles" default name.
+        mnuCloseItem.Enabled = False
+        mnuOpenItem.Enabled = True
+        PuzzleSelecedFromFile = False
+        ComboBox1.Items.Clear()
+        InitializeComboButton()
+        NewPuzzle()
+        OpenFileDialog1.FileName = ""
+    End Sub
+
+    Private Sub mnuSaveGame_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSaveGame.Click
+        SaveFileDialog1.Filter = "Text files (*.txt)|*.txt|SDO files (*.sdo)|*.sdo"
+        SaveFileDialog1.FilterIndex = 1
+        SaveFileDialog1.RestoreDirectory = False 'Open the directory it was opened from for saving
+        Dim str As String
+        ' The default name is the opened path without its four-character extension plus the puzzle
+        ' number, e.g. "C:\p\hard.txt" and puzzle 3 give "C:\p\hard3".
+        Dim Len As Integer = OpenFileDialog1.FileName.Length
+        If Len < 4 Then
+            str = "SamplePuzzles"
+        Else
+            str = OpenFileDialog1.FileName.Substring(0, Len - 4)
+        End If
+        str = str & PuzzleNum.ToString
+        SaveFileDialog1.FileName = str
+        If SaveFileDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then
+            Exit Sub
+        End If
+        If SaveFileDialog1.FileName <> "" Then
+            Try
+                Dim row, col As Integer
+
+                Dim ext As String
+                Len = SaveFileDialog1.FileName.Length
+                ' The format is chosen only from the last four characters. Any other extension
+                ' opens the file but writes nothing.
+                ext = SaveFileDialog1.FileName.Substring(Len - 4, 4)
+                'Specify the filename to be saved to the HardDrive
+                FileOpen(1, SaveFileDialog1.FileName, OpenMode.Output)
+                'Convert to arrays into text file
+
+                If ext.ToUpper = ".TXT" Then
+                    'Write strategy instructions at beginning of file -- These would not be added into SDO files
+                    PrintLine(1, PuzzleRow(0, 0))
+                    PrintLine(1, PuzzleRow(PuzzleNum, 0))
+                    For row = 1 To 9
+                        Dim strRow As String = ""
+                        For col = 1 To 9
+                            ' Empty cells become spaces because the .txt reader rejects "0".
+                            If Cell(row, col) > 0 Then
+                                strRow = strRow & Cell(row, col)
+                            Else
+                                strRow = strRow & " "
+                            End If
+                        Next
+                        PrintLine(1, strRow)
+                    Next
+
+                ElseIf ext.ToUpper = ".SDO" Then
+                    'Write single string of digits 
+                    Dim strRow As String = ""
+                    For row = 1 To 9
+                        For col = 1 To 9
+                            ' Cells are written as they are, so empty cells become 0 in the
+                            ' 81-digit line the .sdo reader expects.
+                            strRow = strRow & Cell(row, col)
+                        Next
+                    Next
+                    PrintLine(1, strRow)
+                End If
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
+            Finally
+                FileClose(1)
+            End Try
+        End If
+    End Sub
+
+    Private Sub SaveAllGames_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSaveAllGames.Click
+        Dim digit As String
+        Dim row, col, ct As Integer
+        Dim str As String
+        Dim s As String
+
+        Dim sRow As String
+        Dim changeVal As Double
+
+        sRow = ""
+
+        SaveFileDialog1.Filter = "Text files (*.txt)|*.txt|SDO files (*.sdo)|*.sdo"
+        SaveFileDialog1.FilterIndex = 1
+        SaveFileDialog1.RestoreDirectory = False 'Open the directory it was opened from for saving
+        If SaveFileDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then
+            Exit Sub
+        End If
+        If SaveFileDialog1.FileName <> "" Then
+            Try
+
+                Dim ext As String
+                Dim Len As Integer = SaveFileDialog1.FileName.Length
+                ext = SaveFileDialog1.FileName.Substring(Len - 4, 4)
+
+                If ext.ToUpper = ".TXT" Then
+                    'Specify the filename to be saved to the HardDrive
+                    FileOpen(1, SaveFileDialog1.FileName, OpenMode.Output)
+                    'Convert to arrays into text file
+                    'Write strategy instructions at beginning of file -- These would not be added into SDO files
+                    PrintLine(1, PuzzleRow(0, 0))
+                    ' Puzzles are stored at indexes 1 to NumberOfPuzzles - 1.
+                    For ct = 1 To (NumberOfPuzzles - 1)
+                        PrintLine(1, PuzzleRow(ct, 0))
+                        For row = 1 To 9
+                            PrintLine(1, PuzzleRow(ct, row))
+                        Next
+                        ' A blank line ends each puzzle. The reader skips it while it waits for
+                        ' the next title.
+                        PrintLine(1, "")
+                    Next
+                ElseIf ext.ToUpper = ".SDO" Then
+                    str = SaveFileDialog1.FileName.Substring(0, Len - 4)
+                    For ct = 1 To (NumberOfPuzzles - 1)
+                        sRow = ""
+                        'Write single string of digits 
+                        s = str & "_" & ct.ToString & ".sdo"
+                        'Specify the filename to be saved to the HardDrive
+                        FileOpen(1, s, OpenMode.Output)
+                        For row = 1 To 9
+                            For col = 1 To 9
+                                digit = PuzzleRow(ct, row).Substring(col - 1, 1)
+                                ' Val(" ") is 0, so blank cells from the .txt grid become 0 here.
+                                changeVal = Val(digit)
+                                sRow = sRow & changeVal.ToString
+                            Next
+                        Next
+                        PrintLine(1, sRow)
+                        ' File number 1 is reused on the next pass, so it must be closed before
+                        ' the next FileOpen.
+                        FileClose(1)
+                    Next
+
+                End If
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
+            Finally
+                FileClose(1)
+            End Try
+        End If
+
+    End Sub
+
+    Private Sub mnuSaveStrategies_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSaveStrategies.Click
+        Dim str As String
+        Dim Len As Integer = OpenFileDialog1.FileName.Length
+        If Len < 4 Then
+            str = "SamplePuzzles"
+        Else
+            str = OpenFileDialog1.FileName.Substring(0, Len - 4)
+        End If
+        SaveFileDialog1.FileName = str
+        SaveFileDialog1.Filter = "Strategy Text files (*.str)|*.str"
+        If SaveFileDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then
+            Exit Sub
+        End If
+        If SaveFileDialog1.FileName <> "" Then
+            Try
+                'Specify the filename to be saved to the HardDrive
+                FileOpen(1, SaveFileDialog1.FileName, OpenMode.Output)
+                'Convert to arrays into text file
+                PrintLine(1, RichTextBoxSolution.Text)
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
+            Finally
+                FileClose(1)
+            End Try
+        End If
+    End Sub
+
+    Private Sub mnuPrintStrategies_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPrintStrategies.Click
+        PrintStrategies()
+    End Sub
+
+
+    Private Sub mnuHelpInstructions_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelpInstructions.Click
+        Dim HelpInst As New HelpInstructions
+        HelpInst.ShowDialog()
+    End Sub
+
+    Private Sub mnuHelpStrategiesUsed_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelpStrategiesUsed.Click
+        Dim HelpStrat As New HelpStrategies
+        HelpStrat.ShowDialog()
+    End Sub
+
+    Private Sub mnuHelpAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelpAbout.Click
+        Dim txt As String
+        txt = "Author:     Jane Sample" & vbCrLf & vbCrLf & _
+            "Version:    3.0   8/12/2009" & vbCrLf & vbCrLf & _
+            "Copyright:  Jane Sample" & vbCrLf & vbCrLf & _
+                   "Framework:  .NET 3.5" & vbCrLf & vbCrLf & _
+            "Support:    http://www.puzzle-site.example" & vbCrLf & vbCrLf & _
+            "The latest version of the program can be downloaded from:" & vbCrLf & _
+            "http://www.puzzle-site.example/sudoku_v2.html"
+        MsgBox(txt, MsgBoxStyle.Information, "About Sudoku by J.S.")
+    End Sub
+
+    Private Sub btnUndo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUndo.Click
+        Undo_LastMove()
+    End Sub
+
+    Private Sub Undo_LastMove()
+        Dim len As Integer = RichTextBoxSolution.Text.Length
+        Dim start As Integer
+        start = len - 1
+        ' This stops on the last line feed, or at 0 if the log has only one line.
+        Do While Not RichTextBoxSolution.Text.Substring(start, 1) = vbLf And start > 0
+            start -= 1
+        Loop
+        'start is now the character located before last carriage return -1
+
+        If InStr(start, RichTextBoxSolution.Text, "Start", CompareMethod.Text) = 0 Then
+            ' The last log line must end with the row digit four characters from the end and the
+            ' column digit two from the end.
+            Dim row0 As Integer = CInt(Val(RichTextBoxSolution.Text.Substring(len - 4, 1)))
+            Dim col0 As Integer = CInt(Val(RichTextBoxSolution.Text.Substring(len - 2, 1)))
+            Dim prevnum As Integer = CInt(Val(RichTextBoxSolution.Text.Substring(len - 10, 1)))
+
+            Dim iTextBox As Integer
+            ' This maps the cell to a 1-based box index, e.g. row 2, column 3 gives 12.
+            iTextBox = (row0 - 1) * 9 + col0
+            AssignCell_to_TextBox(iTextBox, " "c)
+            ' Cuts the log just before its last line feed, removing the undone move's line.
+            RichTextBoxSolution.Text = RichTextBoxSolution.Text.Substring(0, start - 1 + 1)
+        Else
+            MessageBox.Show("No more digits to undo. The remaining are the initial digits.")
+        End If
+    End Sub
+
+    Private Sub mnuSolveAllGames_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSolveAllGames.Click
+        SolveAllGamePuzzles()
+    End Sub
+
+    Private Sub SolveAllGamePuzzles()
+        Dim s As MsgBoxResult
+        ' The count shown is NumberOfPuzzles - 1, matching the 1-based puzzle indexes.
+        s = MsgBox("Are you sure you want to solve all " & NumberOfPuzzles - 1 & " game puzzles?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Solve All Games")
+
+        If s = MsgBoxResult.No Then
+            Exit Sub
+        End If
+
+        Dim AllGameStrategies As String = ""
+        Dim ct As Integer
+        SolveAllGames = True
+        For ct = 1 To (NumberOfPuzzles - 1)
+            ' Times are cleared first so the summary lists only puzzles that recorded a time in
+            ' this run.
+            TimeToSolvePuzzle(ct) = ""
+        Next
+
+        For ct = 0 To (NumberOfPuzzles - 2)
+            ' Combo item ct holds puzzle ct + 1, hence the loop runs from 0 to NumberOfPuzzles -
+            ' 2.
+            ComboBox1.Text = ComboBox1.Items(ct) 'This changes the selected index
+            ' The flag is raised only for the PlaceDigit call and lowered right after it.
+            ComputerPlacingDigit = True
+            PlaceDigit("CONTINUALLY")
+            ComputerPlacingDigit = False
+            ' Each puzzle's log is read after it is solved, before the next selection replaces it.
+            If ct = 0 Then
+                AllGameStrategies = RichTextBoxSolution.Text
+            Else
+                AllGameStrategies = AllGameStrategies & vbCrLf & vbCrLf & RichTextBoxSolution.Text
+            End If
+        Next
+        AllGameStrategies = AllGameStrategies & vbCrLf
+        For ct = 1 To (NumberOfPuzzles - 1)
+            If TimeToSolvePuzzle(ct) > "" Then
+                AllGameStrategies = AllGameStrategies & vbCrLf & TimeToSolvePuzzle(ct) & " Puzzle #" & ct & " entitled " & PuzzleRow(ct, 0)
+            End If
+        Next
+        ' The joined logs replace the log box, so Save Strategies and Print Strategies then cover
+        ' every puzzle.
+        RichTextBoxSolution.Text = AllGameStrategies
+        MsgBox("All " & (NumberOfPuzzles - 1) & " game puzzles are solved!!!!" & vbCrLf & "You may choose to save the Strategies log, under the File menu.", MsgBoxStyle.Information, "Solve all Games")
+
+        SolveAllGames = False
+    End Sub
+
+End Class
