@@ -407,4 +407,115 @@ Partial Public Class Form1
         SolveAllGames = False
     End Sub
 
+    Dim DigitButton As Button
+
+    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ReDim Cell(9, 9)
+        InitializeComboButton()
+        NewPuzzle()
+    End Sub
+
+    Private Sub InitializeComboButton()
+        'Without a file, the puzzles built into the program: a title and nine rows each, a space for an empty square
+        If Not PuzzleSelecedFromFile Then
+            Dim Puzzles() As String = { _
+                "Easy 1", "    9541 ", "  18   5 ", " 95    62", " 7   49  ", "    7    ", "3  6 2   ", "1 84  7 5", " 6  5  31", "    1    ", _
+                "Easy 2", "   9     ", "    415 7", " 2     69", "   39  7 ", "  8      ", " 965     ", " 6  7   2", "4 9  5 13", "5  8     ", _
+                "Medium 1", "  68   2 ", " 5   478 ", "  2    1 ", "3  5    9", "82       ", " 6  3   8", "   4 369 ", "5        ", " 19  5   ", _
+                "Medium 2", "   4     ", "36   1  5", "    953  ", "  4      ", "      9 7", "79  1 482", "  7  2 1 ", " 4   6 9 ", "  2 8 7  ", _
+                "Hard 1", "       16", "     1   ", "7 6 8  2 ", " 8 63  9 ", "    9  5 ", "     4   ", "5 7   4 9", " 29  5   ", "4    8  5", _
+                "Hard 2", "    1  43", "     761 ", "      5  ", "     3 7 ", "7 9 51  6", "   2   58", "  6   3  ", "4 7      ", " 8 62   1"}
+            NumberOfPuzzles = Puzzles.Length \ 10 + 1
+            ReDim PuzzleRow(NumberOfPuzzles - 1, 9)
+            PuzzleRow(0, 0) = "Sample Puzzles"
+            For i As Integer = 0 To Puzzles.Length - 1
+                PuzzleRow(i \ 10 + 1, i Mod 10) = Puzzles(i)
+            Next
+        End If
+        For i As Integer = 1 To NumberOfPuzzles - 1
+            ComboBox1.Items.Add(PuzzleRow(i, 0))
+        Next
+        ReDim TimeToSolvePuzzle(NumberOfPuzzles)
+    End Sub
+
+    Private Sub NewPuzzle()
+        'The next puzzle of the list, the first after the last or when the list was just filled
+        ComboBox1.SelectedIndex = (ComboBox1.SelectedIndex + 1) Mod ComboBox1.Items.Count
+    End Sub
+
+    Private Sub btnNewPuzzle_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNewPuzzle.Click
+        NewPuzzle()
+    End Sub
+
+    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
+        If ComboBox1.SelectedIndex < 0 Then Exit Sub
+        PuzzleNum = ComboBox1.SelectedIndex + 1
+        RichTextBoxSolution.Text = "Puzzle #" & PuzzleNum & " entitled " & PuzzleRow(PuzzleNum, 0) & vbLf & "Start"
+        For i As Integer = 1 To 81
+            Dim digit As Char = PuzzleRow(PuzzleNum, (i - 1) \ 9 + 1)((i - 1) Mod 9)
+            If Val(digit) = 0 Then digit = " "c
+            Square(i).ForeColor = IIf(digit = " "c, Color.Black, Color.Blue)
+            AssignCell_to_TextBox(i, digit)
+        Next
+        lblStrategyUsed.Text = ""
+    End Sub
+
+    Private Sub AssignCell_to_TextBox(ByVal i As Integer, ByVal digit As Char)
+        Square(i).Text = digit
+    End Sub
+
+    Private Sub Square_TextChanged(ByVal sender As Object, ByVal e As EventArgs)
+        Dim i As Integer = Array.IndexOf(Square, sender)
+        Dim row As Integer = (i - 1) \ 9 + 1
+        Dim col As Integer = (i - 1) Mod 9 + 1
+        Cell(row, col) = Val(Square(i).Text)
+        lblEmptySquares.Text = EmptySquares()
+        lblFilledSquares.Text = 81 - EmptySquares()
+        'Given digits and the computer's digits are not manual moves
+        If Cell(row, col) > 0 And Not ComputerPlacingDigit And Val(PuzzleRow(PuzzleNum, row)(col - 1)) = 0 Then
+            RichTextBoxSolution.AppendText(vbLf & "Manual: " & Cell(row, col) & " at (" & row & "," & col & ")")
+        End If
+    End Sub
+
+    Private Function EmptySquares() As Integer
+        Dim Count As Integer = 0
+        For row As Integer = 1 To 9
+            For col As Integer = 1 To 9
+                If Cell(row, col) = 0 Then Count += 1
+            Next
+        Next
+        Return Count
+    End Function
+
+    Private Sub DigitButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click, Button3.Click, Button4.Click, Button5.Click, Button6.Click, Button7.Click, Button8.Click, Button9.Click, Button10.Click, Button13.Click
+        If DigitButton IsNot Nothing Then DigitButton.ResetBackColor()
+        DigitButton = sender
+        DigitButton.BackColor = Color.Yellow
+    End Sub
+
+    Private Sub Square_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim i As Integer = Array.IndexOf(Square, sender)
+        If DigitButton IsNot Nothing AndAlso DigitButton IsNot Button13 AndAlso Square(i).Text.Trim = "" Then
+            AssignCell_to_TextBox(i, DigitButton.Text)
+        End If
+    End Sub
+
+    Private Sub Square_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs)
+        Dim i As Integer = Array.IndexOf(Square, sender)
+        If DigitButton Is Button13 AndAlso e.KeyChar >= "1"c AndAlso e.KeyChar <= "9"c AndAlso Square(i).Text.Trim = "" Then
+            AssignCell_to_TextBox(i, e.KeyChar)
+        End If
+        e.Handled = True
+    End Sub
+
+    Private Sub btnQuit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnQuit.Click, mnuExitItem.Click
+        Me.Close()
+    End Sub
+
+    Private Sub PlaceDigit(ByVal Mode As String)
+    End Sub
+
+    Private Sub PrintStrategies()
+    End Sub
+
 End Class

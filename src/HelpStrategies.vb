@@ -1,0 +1,3 @@
+Public Class HelpStrategies
+    Inherits HelpInstructions
+End Class
