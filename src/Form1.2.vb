@@ -458,6 +458,7 @@ Partial Public Class Form1
             AssignCell_to_TextBox(i, digit)
         Next
         lblStrategyUsed.Text = ""
+        If lblTimer.Visible Then mnuTimerEnable.PerformClick()
     End Sub
 
     Private Sub AssignCell_to_TextBox(ByVal i As Integer, ByVal digit As Char)
@@ -469,12 +470,14 @@ Partial Public Class Form1
         Dim row As Integer = (i - 1) \ 9 + 1
         Dim col As Integer = (i - 1) Mod 9 + 1
         Cell(row, col) = Val(Square(i).Text)
-        lblEmptySquares.Text = EmptySquares()
-        lblFilledSquares.Text = 81 - EmptySquares()
+        Dim Empty As Integer = EmptySquares()
+        lblEmptySquares.Text = Empty
+        lblFilledSquares.Text = 81 - Empty
         'Given digits and the computer's digits are not manual moves
         If Cell(row, col) > 0 And Not ComputerPlacingDigit And Val(PuzzleRow(PuzzleNum, row)(col - 1)) = 0 Then
             RichTextBoxSolution.AppendText(vbLf & "Manual: " & Cell(row, col) & " at (" & row & "," & col & ")")
         End If
+        If Empty = 0 Then Timer1.Stop()
     End Sub
 
     Private Function EmptySquares() As Integer
@@ -510,6 +513,62 @@ Partial Public Class Form1
 
     Private Sub btnQuit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnQuit.Click, mnuExitItem.Click
         Me.Close()
+    End Sub
+
+    Private Sub mnuOpenItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOpenItem.Click
+        OpenFileDialog1.Filter = "Text files (*.txt)|*.txt|SDO files (*.sdo)|*.sdo"
+        If OpenFileDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then
+            Exit Sub
+        End If
+        Dim Lines() As String = File.ReadAllLines(OpenFileDialog1.FileName)
+        Dim OldPuzzleRow(,) As String = PuzzleRow
+        ReDim PuzzleRow(Lines.Length, 9)
+        PuzzleNum = 0
+        Dim Row As Integer = -1
+        Dim Skipping As Boolean = False
+        For Each LineOfText As String In Lines
+            If OpenFileDialog1.FileName.ToUpper.EndsWith(".SDO") Then
+                ProcessLineOfTextSDO(LineOfText)
+            ElseIf Skipping Then
+                'The rest of a rejected puzzle, up to the blank line that ends it
+                Skipping = LineOfText.Length > 0
+            ElseIf Not ProcessLineOfText(LineOfText, Row) Then
+                Row = 0
+                Skipping = LineOfText.Length > 0
+            End If
+        Next
+        If PuzzleNum = 0 Then
+            'No valid puzzle: keep the puzzles that were there
+            PuzzleRow = OldPuzzleRow
+            PuzzleNum = ComboBox1.SelectedIndex + 1
+            Exit Sub
+        End If
+        PuzzleSelecedFromFile = True
+        mnuOpenItem.Enabled = False
+        mnuCloseItem.Enabled = True
+        NumberOfPuzzles = PuzzleNum + 1
+        ComboBox1.Items.Clear()
+        InitializeComboButton()
+        NewPuzzle()
+    End Sub
+
+    Dim TimerSeconds As Integer
+
+    Private Sub mnuTimerEnable_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTimerEnable.Click
+        TimerSeconds = 0
+        lblTimer.Text = "00:00"
+        lblTimer.Visible = True
+        Timer1.Start()
+    End Sub
+
+    Private Sub mnuTimerDisable_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTimerDisable.Click
+        Timer1.Stop()
+        lblTimer.Visible = False
+    End Sub
+
+    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+        TimerSeconds += 1
+        lblTimer.Text = Format(TimerSeconds \ 60, "00") & ":" & Format(TimerSeconds Mod 60, "00")
     End Sub
 
     Private Sub PlaceDigit(ByVal Mode As String)
