@@ -571,8 +571,152 @@ Partial Public Class Form1
         lblTimer.Text = Format(TimerSeconds \ 60, "00") & ":" & Format(TimerSeconds Mod 60, "00")
     End Sub
 
-    Private Sub PlaceDigit(ByVal Mode As String)
+    Private Sub btnPlaceNextDigit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPlaceNextDigit.Click
+        ComputerPlacingDigit = True
+        PlaceDigit("ONCE")
+        ComputerPlacingDigit = False
     End Sub
+
+    Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button14.Click
+        ComputerPlacingDigit = True
+        PlaceDigit("CONTINUALLY")
+        ComputerPlacingDigit = False
+    End Sub
+
+    Private Sub mnuSolveUsingBruteForce_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSolveUsingBruteForce.Click
+        ComputerPlacingDigit = True
+        SolveBruteForce(True)
+        ComputerPlacingDigit = False
+    End Sub
+
+    ''' <summary>
+    ''' "ONCE" places one digit by a strategy, "CONTINUALLY" goes on until the board is full. When the
+    ''' strategies find nothing, the Brute Force Method finishes the board, asked first unless all games
+    ''' are being solved.
+    ''' </summary>
+    Private Sub PlaceDigit(ByVal Mode As String)
+        Dim StartTime As Double = DateAndTime.Timer
+        Do While EmptySquares() > 0
+            If Not SingleCandidate() AndAlso Not SinglePosition() Then
+                If SolveAllGames OrElse MsgBox("The strategies find no further digit. Finish the puzzle with the Brute Force Method?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Brute Force") = MsgBoxResult.Yes Then
+                    SolveBruteForce(Not SolveAllGames)
+                End If
+                Exit Do
+            End If
+            If Mode = "ONCE" Then Exit Do
+        Loop
+        If SolveAllGames Then TimeToSolvePuzzle(PuzzleNum) = Format(DateAndTime.Timer - StartTime, "0.000") & " sec"
+    End Sub
+
+    Private Sub PlaceStrategyDigit(ByVal Strategy As String, ByVal row As Integer, ByVal col As Integer, ByVal digit As Integer)
+        lblStrategyUsed.Text = Strategy
+        RichTextBoxSolution.AppendText(vbLf & Strategy & ": " & digit & " at (" & row & "," & col & ")")
+        AssignCell_to_TextBox((row - 1) * 9 + col, CStr(digit))
+    End Sub
+
+    Private Function Fits(ByVal row As Integer, ByVal col As Integer, ByVal digit As Integer) As Boolean
+        For k As Integer = 1 To 9
+            If Cell(row, k) = digit Or Cell(k, col) = digit Or Cell(3 * ((row - 1) \ 3) + (k - 1) \ 3 + 1, 3 * ((col - 1) \ 3) + (k - 1) Mod 3 + 1) = digit Then Return False
+        Next
+        Return True
+    End Function
+
+    ''' <summary>The digits that fit a square by its row, column and box, its own digit left out.</summary>
+    Private Function Candidates(ByVal row As Integer, ByVal col As Integer) As String
+        Dim digit As Integer = Cell(row, col)
+        Candidates = ""
+        Cell(row, col) = 0
+        For d As Integer = 1 To 9
+            If Fits(row, col, d) Then Candidates &= d
+        Next
+        Cell(row, col) = digit
+    End Function
+
+    Private Function SingleCandidate() As Boolean
+        'An empty square where only one digit fits
+        For i As Integer = 1 To 81
+            Dim row As Integer = (i - 1) \ 9 + 1
+            Dim col As Integer = (i - 1) Mod 9 + 1
+            If Cell(row, col) = 0 AndAlso Candidates(row, col).Length = 1 Then
+                PlaceStrategyDigit("Single Candidate", row, col, Val(Candidates(row, col)))
+                Return True
+            End If
+        Next
+        Return False
+    End Function
+
+    Private Function SinglePosition() As Boolean
+        'A digit that fits only one square of a row, column or box
+        Dim UnitName() As String = {"Row", "Column", "Box"}
+        For digit As Integer = 1 To 9
+            For unit As Integer = 0 To 26
+                Dim n As Integer = unit Mod 9 + 1
+                Dim Count, row, col, FoundRow, FoundCol As Integer
+                Count = 0
+                For k As Integer = 1 To 9
+                    Select Case unit \ 9
+                        Case 0 : row = n : col = k
+                        Case 1 : row = k : col = n
+                        Case Else : row = 3 * ((n - 1) \ 3) + (k - 1) \ 3 + 1 : col = 3 * ((n - 1) Mod 3) + (k - 1) Mod 3 + 1
+                    End Select
+                    If Cell(row, col) = 0 AndAlso Fits(row, col, digit) Then
+                        Count += 1
+                        FoundRow = row
+                        FoundCol = col
+                    End If
+                Next
+                If Count = 1 Then
+                    PlaceStrategyDigit("Single Position in " & UnitName(unit \ 9) & " " & n, FoundRow, FoundCol, digit)
+                    Return True
+                End If
+            Next
+        Next
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' Fills every empty square by trying digits square by square with backtracking. The work is
+    ''' estimated first as the product of the candidate counts of the empty squares; it is 0 when a
+    ''' square has no candidate or a digit clashes with another, and then there is no solution.
+    ''' </summary>
+    Private Sub SolveBruteForce(ByVal Warn As Boolean)
+        Dim Work As Double = 1
+        For row As Integer = 1 To 9
+            For col As Integer = 1 To 9
+                If Cell(row, col) = 0 Then
+                    Work *= Candidates(row, col).Length
+                ElseIf InStr(Candidates(row, col), Cell(row, col)) = 0 Then
+                    Work = 0
+                End If
+            Next
+        Next
+        If Warn And Work > 1.0E+35 Then
+            If MsgBox("About " & Format(Work, "0E+0") & " combinations of the remaining digits are to be analyzed; this may take a few minutes. Do you want to wait for a solution?", MsgBoxStyle.YesNo + MsgBoxStyle.Exclamation, "Brute Force") = MsgBoxResult.No Then Exit Sub
+        End If
+        If Work = 0 OrElse Not BruteForce(1) Then
+            MsgBox("This puzzle has no solution: a digit on the board is wrong.", MsgBoxStyle.Exclamation, "Brute Force")
+            Exit Sub
+        End If
+        For i As Integer = 1 To 81
+            If Square(i).Text.Trim = "" Then PlaceStrategyDigit("Brute Force", (i - 1) \ 9 + 1, (i - 1) Mod 9 + 1, Cell((i - 1) \ 9 + 1, (i - 1) Mod 9 + 1))
+        Next
+    End Sub
+
+    Private Function BruteForce(ByVal i As Integer) As Boolean
+        'Squares i to 81 of Cell; on failure they are left as they were
+        If i > 81 Then Return True
+        Dim row As Integer = (i - 1) \ 9 + 1
+        Dim col As Integer = (i - 1) Mod 9 + 1
+        If Cell(row, col) > 0 Then Return BruteForce(i + 1)
+        For digit As Integer = 1 To 9
+            If Fits(row, col, digit) Then
+                Cell(row, col) = digit
+                If BruteForce(i + 1) Then Return True
+            End If
+        Next
+        Cell(row, col) = 0
+        Return False
+    End Function
 
     Private Sub PrintStrategies()
     End Sub

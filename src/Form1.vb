@@ -18,7 +18,7 @@ Partial Public Class Form1
         Dim SquareFont As New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Bold)
         For i As Integer = 1 To 81
             Square(i) = New System.Windows.Forms.TextBox
-            Square(i).Location = New System.Drawing.Point(100 + ((i - 1) Mod 9) * 32 + ((i - 1) Mod 9) \ 3 * 6, 20 + ((i - 1) \ 9) * 32 + ((i - 1) \ 9) \ 3 * 6)
+            Square(i).Location = New System.Drawing.Point(100 + ((i - 1) Mod 9) * 32 + 6 * (((i - 1) Mod 9) \ 3), 20 + ((i - 1) \ 9) * 32 + 6 * ((i - 1) \ 27))
             Square(i).Size = New System.Drawing.Size(30, 30)
             Square(i).Font = SquareFont
             Square(i).TextAlign = System.Windows.Forms.HorizontalAlignment.Center
