@@ -718,7 +718,32 @@ Partial Public Class Form1
         Return False
     End Function
 
+    Dim PrintLineNum As Integer
+
+    Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
+        PrintStrategies()
+    End Sub
+
     Private Sub PrintStrategies()
+        If PrintDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            PrintLineNum = 0
+            PrintDocument1.Print()
+        End If
+    End Sub
+
+    Private Sub PrintDocument1_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
+        'The log line by line from the top margin down; the lines that do not fit go on the next page.
+        'In points (MarginBounds is in 1/100 inch): Mono misplaces text drawn in display units on a printer.
+        e.Graphics.PageUnit = GraphicsUnit.Point
+        Dim Lines() As String = RichTextBoxSolution.Text.Split(vbLf)
+        Dim LineHeight As Single = RichTextBoxSolution.Font.GetHeight(e.Graphics)
+        Dim y As Single = e.MarginBounds.Top * 0.72
+        Do While PrintLineNum < Lines.Length AndAlso y + LineHeight <= e.MarginBounds.Bottom * 0.72
+            e.Graphics.DrawString(Lines(PrintLineNum).TrimEnd(vbCr), RichTextBoxSolution.Font, Brushes.Black, e.MarginBounds.Left * 0.72, y)
+            y += LineHeight
+            PrintLineNum += 1
+        Loop
+        e.HasMorePages = PrintLineNum < Lines.Length
     End Sub
 
 End Class
