@@ -10,6 +10,9 @@ Partial Public Class Form1
     Dim ComputerPlacingDigit As Boolean
     Dim SolveAllGames As Boolean
     Dim TimeToSolvePuzzle() As String
+    Dim DigitButton As Button
+    Dim TimerSeconds As Integer
+    Dim PrintLineNum As Integer
 
 
     ''' <summary>
@@ -407,8 +410,6 @@ Partial Public Class Form1
         SolveAllGames = False
     End Sub
 
-    Dim DigitButton As Button
-
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ReDim Cell(9, 9)
         InitializeComboButton()
@@ -551,8 +552,6 @@ Partial Public Class Form1
         InitializeComboButton()
         NewPuzzle()
     End Sub
-
-    Dim TimerSeconds As Integer
 
     Private Sub mnuTimerEnable_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTimerEnable.Click
         TimerSeconds = 0
@@ -717,8 +716,6 @@ Partial Public Class Form1
         Cell(row, col) = 0
         Return False
     End Function
-
-    Dim PrintLineNum As Integer
 
     Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
         PrintStrategies()
