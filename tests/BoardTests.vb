@@ -1,6 +1,4 @@
 Public Class BoardTests
-    Const Easy1 As String = "    9541   18   5  95    62 7   49      7    3  6 2   1 84  7 5 6  5  31    1    "
-
     <Fact>
     Public Sub StartShowsTheFirstBuiltInPuzzle()
         Dim f = Start()

@@ -2,16 +2,11 @@ Imports System.IO
 
 Public Class FileTests
     Const Easy1Solved As String = "683295417421867359795341862572134986846579123319682574138426795964758231257913648"
-    ReadOnly Dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())).FullName
+    ReadOnly Dir As String = NewFolder()
 
     Function Puzzles(f As sudoku.Form1) As String()
         Return f.ComboBox1.Items.Cast(Of String).ToArray()
     End Function
-
-    Sub Open(f As sudoku.Form1, file As String)
-        Answer(Path.Combine(Dir, file))
-        f.mnuOpenItem.PerformClick()
-    End Sub
 
     <Fact>
     Public Sub OpenShowsTheValidPuzzlesOfATxtFileAndCloseRevertsToTheBuiltInOnes()
@@ -60,7 +55,7 @@ Public Class FileTests
             Answer(Path.Combine(Dir, name))
             f.mnuSaveGame.PerformClick()
             f.mnuCloseItem.PerformClick()
-            Open(f, name)
+            OpenFile(f, Path.Combine(Dir, name))
             Assert.Equal(played, Board(f))
         Next
         Assert.Equal(played.Replace(" ", "0") & vbCrLf, File.ReadAllText(Path.Combine(Dir, "game.sdo")))
@@ -78,10 +73,10 @@ Public Class FileTests
         Dim builtIn = Puzzles(f)
         f.ComboBox1.SelectedIndex = 5
         Dim last As String = Board(f)
-        Open(f, "all.txt")
+        OpenFile(f, Path.Combine(Dir, "all.txt"))
         Assert.Equal(builtIn, Puzzles(f))
         f.mnuCloseItem.PerformClick()
-        Open(f, "all_6.sdo")
+        OpenFile(f, Path.Combine(Dir, "all_6.sdo"))
         Assert.Equal(last, Board(f))
         f.Dispose()
     End Sub

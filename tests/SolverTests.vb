@@ -1,17 +1,15 @@
 Imports System.IO
 
 Public Class SolverTests
-    Const Easy1 As String = "    9541   18   5  95    62 7   49      7    3  6 2   1 84  7 5 6  5  31    1    "
     Const Hard1Solved As String = "294753816358261947716489523185632794643897152972514368537126489829345671461978235"
     Const Hard2Solved As String = "675912843832547619941386527158463972729851436364279158216795384497138265583624791"
-    ReadOnly Dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())).FullName
+    ReadOnly Dir As String = NewFolder()
 
     ''' <summary>Opens a one-line .sdo file with the given board, 0 for an empty square.</summary>
     Function OpenBoard(board As String) As sudoku.Form1
         Dim f = Start()
         File.WriteAllText(Path.Combine(Dir, "board.sdo"), board)
-        Answer(Path.Combine(Dir, "board.sdo"))
-        f.mnuOpenItem.PerformClick()
+        OpenFile(f, Path.Combine(Dir, "board.sdo"))
         Return f
     End Function
 

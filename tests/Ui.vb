@@ -1,3 +1,4 @@
+Imports System.IO
 Imports System.Reflection
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
@@ -5,6 +6,18 @@ Imports System.Reflection
 ''' <summary>Drives Form1 as a user does, and answers the modal dialogs that it opens.</summary>
 Module Ui
     Public Captions As New List(Of String)
+    Public Const Easy1 As String = "    9541   18   5  95    62 7   49      7    3  6 2   1 84  7 5 6  5  31    1    "
+
+    ''' <summary>A new empty folder for the files that a test writes.</summary>
+    Public Function NewFolder() As String
+        Return Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())).FullName
+    End Function
+
+    ''' <summary>File > Open, its dialog answered with the file's path.</summary>
+    Public Sub OpenFile(f As sudoku.Form1, file As String)
+        Answer(file)
+        f.mnuOpenItem.PerformClick()
+    End Sub
 
     Public Function Start() As sudoku.Form1
         Dim f As New sudoku.Form1
