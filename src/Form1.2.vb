@@ -29,12 +29,13 @@ Partial Public Class Form1
                 If LineOfText.Trim(" ") <> "" Then 'if line not blank
                     PuzzleNum += 1
                     Dim index2 As Integer = LineOfText.IndexOf("'--")
+                    PuzzleRow(PuzzleNum, 0) = LineOfText
                     If index2 > -1 Then
                         ' Drops the "'--" note and the one character before it from the title,
-                        ' e.g. "Easy 1 '--hint" gives "Easy 1".
-                        LineOfText = RTrim(LineOfText.Substring(0, index2 - 1))
+                        ' e.g. "Easy 1 '--hint" gives "Easy 1". LineOfText stays whole, as a title
+                        ' left empty must not read as a blank line below.
+                        PuzzleRow(PuzzleNum, 0) = RTrim(LineOfText.Substring(0, Math.Max(index2 - 1, 0)))
                     End If
-                    PuzzleRow(PuzzleNum, 0) = LineOfText
                 Else
                     ' Blank lines before a title are skipped and Row stays at 0.
                     Return True
@@ -235,7 +236,8 @@ Partial Public Class Form1
                     For ct = 1 To (NumberOfPuzzles - 1)
                         PrintLine(1, PuzzleRow(ct, 0))
                         For row = 1 To 9
-                            PrintLine(1, PuzzleRow(ct, row))
+                            ' Empty cells of puzzles read from .sdo files hold "0", which the .txt reader rejects.
+                            PrintLine(1, PuzzleRow(ct, row).Replace("0", " "))
                         Next
                         ' A blank line ends each puzzle. The reader skips it while it waits for
                         ' the next title.
@@ -341,7 +343,8 @@ Partial Public Class Form1
         Loop
         'start is now the character located before last carriage return -1
 
-        If InStr(start, RichTextBoxSolution.Text, "Start", CompareMethod.Text) = 0 Then
+        ' Only a move's line holds " at (": "Start" and the times that end Solve All Games' log are no moves.
+        If InStr(start + 1, RichTextBoxSolution.Text, " at (", CompareMethod.Text) > 0 Then
             ' The last log line must end with the row digit four characters from the end and the
             ' column digit two from the end.
             Dim row0 As Integer = CInt(Val(RichTextBoxSolution.Text.Substring(len - 4, 1)))
@@ -538,6 +541,8 @@ Partial Public Class Form1
                 Skipping = LineOfText.Length > 0
             End If
         Next
+        'A file that ends inside a puzzle's rows ends it as a blank line would
+        If Row > 0 Then ProcessLineOfText("", Row)
         If PuzzleNum = 0 Then
             'No valid puzzle: keep the puzzles that were there
             PuzzleRow = OldPuzzleRow

@@ -35,9 +35,9 @@ Public Class FileTests
 
     <Fact>
     Public Sub AFileWithoutAValidPuzzleKeepsThePuzzles()
-        File.WriteAllLines(Path.Combine(Dir, "bad.txt"), {"Header", "Broken", "12345678x"})
+        File.WriteAllLines(Path.Combine(Dir, "bad.txt"), {"Header", "Broken", "12345678x", "", "Cut short", "123456789"})
         Dim f = Start()
-        Answer(Path.Combine(Dir, "bad.txt"), DialogResult.OK)
+        Answer(Path.Combine(Dir, "bad.txt"), DialogResult.OK, DialogResult.OK)
         f.mnuOpenItem.PerformClick()
         Assert.Equal(6, f.ComboBox1.Items.Count)
         f.btnNewPuzzle.PerformClick()
@@ -78,6 +78,9 @@ Public Class FileTests
         f.mnuCloseItem.PerformClick()
         OpenFile(f, Path.Combine(Dir, "all_6.sdo"))
         Assert.Equal(last, Board(f))
+        Answer(Path.Combine(Dir, "fromsdo.txt"))
+        f.mnuSaveAllGames.PerformClick()
+        Assert.Equal(last, String.Concat(File.ReadAllLines(Path.Combine(Dir, "fromsdo.txt")).Skip(2).Take(9)))
         f.Dispose()
     End Sub
 

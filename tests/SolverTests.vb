@@ -105,6 +105,9 @@ Public Class SolverTests
         Assert.Equal(6, summary.Length)
         Assert.EndsWith("Puzzle #6 entitled Hard 2", summary.Last())
         Assert.Equal(6, f.RichTextBoxSolution.Lines.Count(Function(l) l = "Start"))
+        Answer(DialogResult.OK)
+        f.btnUndo.PerformClick()
+        Assert.Equal(Hard2Solved, Board(f))
         f.Dispose()
     End Sub
 
