@@ -341,22 +341,21 @@ Partial Public Class Form1
         Do While Not RichTextBoxSolution.Text.Substring(start, 1) = vbLf And start > 0
             start -= 1
         Loop
-        'start is now the character located before last carriage return -1
+        'start is now the position of the last line feed
 
         ' Only a move's line holds " at (": "Start" and the times that end Solve All Games' log are no moves.
         If InStr(start + 1, RichTextBoxSolution.Text, " at (", CompareMethod.Text) > 0 Then
             ' The last log line must end with the row digit four characters from the end and the
             ' column digit two from the end.
-            Dim row0 As Integer = CInt(Val(RichTextBoxSolution.Text.Substring(len - 4, 1)))
-            Dim col0 As Integer = CInt(Val(RichTextBoxSolution.Text.Substring(len - 2, 1)))
-            Dim prevnum As Integer = CInt(Val(RichTextBoxSolution.Text.Substring(len - 10, 1)))
+            Dim row As Integer = Val(RichTextBoxSolution.Text.Substring(len - 4, 1))
+            Dim col As Integer = Val(RichTextBoxSolution.Text.Substring(len - 2, 1))
 
             Dim iTextBox As Integer
-            ' This maps the cell to a 1-based box index, e.g. row 2, column 3 gives 12.
-            iTextBox = (row0 - 1) * 9 + col0
+            ' This maps the cell to a 1-based text box index, e.g. row 2, column 3 gives 12.
+            iTextBox = (row - 1) * 9 + col
             AssignCell_to_TextBox(iTextBox, " "c)
             ' Cuts the log just before its last line feed, removing the undone move's line.
-            RichTextBoxSolution.Text = RichTextBoxSolution.Text.Substring(0, start - 1 + 1)
+            RichTextBoxSolution.Text = RichTextBoxSolution.Text.Substring(0, start)
         Else
             MessageBox.Show("No more digits to undo. The remaining are the initial digits.")
         End If
