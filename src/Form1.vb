@@ -28,13 +28,13 @@ Partial Public Class Form1
             If LineOfText.Length > 0 Then 'if line not blank
                 If LineOfText.Trim(" ") <> "" Then 'if line not blank
                     PuzzleNum += 1
-                    Dim index2 As Integer = LineOfText.IndexOf("'--")
+                    Dim noteIndex As Integer = LineOfText.IndexOf("'--")
                     PuzzleRow(PuzzleNum, 0) = LineOfText
-                    If index2 > -1 Then
+                    If noteIndex > -1 Then
                         ' Drops the "'--" note and the one character before it from the title,
                         ' e.g. "Easy 1 '--hint" gives "Easy 1". LineOfText stays whole, as a title
                         ' left empty must not read as a blank line below.
-                        PuzzleRow(PuzzleNum, 0) = RTrim(LineOfText.Substring(0, Math.Max(index2 - 1, 0)))
+                        PuzzleRow(PuzzleNum, 0) = RTrim(LineOfText.Substring(0, Math.Max(noteIndex - 1, 0)))
                     End If
                 Else
                     ' Blank lines before a title are skipped and Row stays at 0.
